@@ -103,10 +103,10 @@ Public Class 热键框
         End If
 
         ' Backspace (8), Space (32) and Delete (46) clear the box to the placeholder, as does
-        ' empty text or text ending in "+". The Select below then runs because the text is "无设置";
+        ' empty text. The Select below then runs because the text is "无设置";
         ' these three codes have no Case, so the placeholder stays, hotkeyB keeps its old value
         ' and addk drops to 0.
-        If Strings.Right(Text, 1) = "+" Or Text = "" Or keyValue = 8 Or keyValue = 32 Or keyValue = 46 Then Text = "无设置"
+        If Text = "" Or keyValue = 8 Or keyValue = 32 Or keyValue = 46 Then Text = "无设置"
         ' With no modifier held, or with the placeholder shown, the pressed key replaces the whole
         ' text as a single key with no modifier.
         If Text = "无设置" Or shift = True Then
@@ -222,32 +222,32 @@ Public Class 热键框
         Else
             '1、按shift，自动显示
             If m.Shift And Not m.Control And Not m.Alt Then
-                Text = "Shift"
+                Text = "Shift+"
                 addk = 4
             End If
             '2、control，自动显示
             If m.Control And Not m.Shift And Not m.Alt Then
                 ' Setting the property converts 2 to String and back, so addk ends up 2, as the
                 ' other branches set it directly.
-                Text = "Ctrl"
+                Text = "Ctrl+"
                 热键A值 = 2
             End If
             '3、alt，自动显示
             If m.Alt And Not m.Shift And Not m.Control Then
-                Text = "Alt"
+                Text = "Alt+"
                 addk = 1
             End If
             '判断是否Shift+Ctrl
             If m.Shift And m.Control Then
-                Text = "Shift+Ctrl"
+                Text = "Shift+Ctrl+"
                 addk = 6
             ElseIf m.Shift And m.Alt Then
                 '是否Shift+alt
-                Text = "Shift+Alt"
+                Text = "Shift+Alt+"
                 addk = 5
             ElseIf m.Control And m.Alt Then
                 '是否ctrl+alt
-                Text = "Ctrl+Alt"
+                Text = "Ctrl+Alt+"
                 addk = 3
             End If
 

@@ -53,6 +53,7 @@ Partial Class 关于窗口
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(88, 17)
         Me.Label2.TabIndex = 1
+        Me.Label2.Tag = 1
         Me.Label2.Text = "访问设置网址"
         Me.工具提示控件.SetToolTip(Me.Label2, "打开一个网址，设置软件主页")
         '
@@ -65,6 +66,7 @@ Partial Class 关于窗口
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(122, 17)
         Me.Label3.TabIndex = 2
+        Me.Label3.Tag = 2
         Me.Label3.Text = "访问军校网站"
         Me.工具提示控件.SetToolTip(Me.Label3, "顺序点击桌面的““我的电脑→软件资料””")
         '
@@ -87,6 +89,7 @@ Partial Class 关于窗口
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(190, 17)
         Me.Label5.TabIndex = 4
+        Me.Label5.Tag = 4
         Me.Label5.Text = "违反军校道德，开发人员所知"
         Me.工具提示控件.SetToolTip(Me.Label5, "开发者资料，这是违命题o(s ^ 0 ^ )o")
         '

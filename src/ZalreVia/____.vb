@@ -9,8 +9,8 @@ Namespace ZalreVia
 Public Class 关于窗口
     Private Sub 关于窗口_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ClockOverlay.ClockRenderer.IsAnimating = False
-        Desktop.Shell.MainContext.主窗口.ContextMenuStrip = Desktop.Shell.MainContext.主窗口.右键菜单
-        Desktop.Shell.MainContext.主窗口.主显示控件.ContextMenuStrip = Desktop.Shell.MainContext.主窗口.右键菜单
+        My.Forms.主窗口.ContextMenuStrip = My.Forms.主窗口.右键菜单
+        My.Forms.主窗口.时钟显示区.ContextMenuStrip = My.Forms.主窗口.右键菜单
         System.GC.Collect()
         ' The form is disposed on close, so each showing needs a new instance.
         Me.Dispose()
@@ -18,9 +18,9 @@ Public Class 关于窗口
     Private Sub 关于窗口_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Region = New Drawing.Region(Clock.窗体.设置窗体菱角(Me, 3))
         ClockOverlay.ClockRenderer.IsAnimating = True
-        Desktop.Shell.MainContext.主窗口.ContextMenuStrip = Nothing
-        Desktop.Shell.MainContext.主窗口.主显示控件.ContextMenuStrip = Nothing
-        Label1.Text = "风驰影    V" + Strings.Left(Desktop.Shell.Application.Info.Version.ToString, 5)
+        My.Forms.主窗口.ContextMenuStrip = Nothing
+        My.Forms.主窗口.时钟显示区.ContextMenuStrip = Nothing
+        Label1.Text = "风驰影    V" + Strings.Left(My.Application.Info.Version.ToString, 5)
     End Sub
 
     ''' <summary>

@@ -45,8 +45,8 @@ Partial Public Class 万年历窗口
 
     Private Sub 万年历窗口_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ClockOverlay.ClockRenderer.IsInitialized = False
-        Desktop.Shell.MainContext.主窗口.ContextMenuStrip = Desktop.Shell.MainContext.主窗口.右键菜单()
-        Desktop.Shell.MainContext.主窗口.时钟显示区.ContextMenuStrip = Desktop.Shell.MainContext.主窗口.右键菜单()
+        My.Forms.主窗口.ContextMenuStrip = My.Forms.主窗口.右键菜单()
+        My.Forms.主窗口.时钟显示区.ContextMenuStrip = My.Forms.主窗口.右键菜单()
         GC.Collect()
         Dispose()
     End Sub
@@ -61,8 +61,8 @@ Partial Public Class 万年历窗口
         End If
         ' The main window's context menus are removed while this form is open, and Closed puts
         ' them back.
-        Desktop.Shell.MainContext.主窗口.ContextMenuStrip = Nothing
-        Desktop.Shell.MainContext.主窗口.时钟显示区.ContextMenuStrip = Nothing
+        My.Forms.主窗口.ContextMenuStrip = Nothing
+        My.Forms.主窗口.时钟显示区.ContextMenuStrip = Nothing
 
         Dim circleyear As Integer
         ' The year list covers 1902 to 2099, so a year's index is Year - 1902. All navigation and
@@ -336,7 +336,7 @@ Partial Public Class 万年历窗口
             If i = 0 Then
                 时辰框.Items.Add(时辰名(i) & 获取干支时(DateAdd("d", -1, fm)))
             Else
-                时辰框.Items.Add(时辰名(i) & 获取干支时(DateAdd("", i * 2, MyDate)))
+                时辰框.Items.Add(时辰名(i) & 获取干支时(DateAdd("h", i * 2, MyDate)))
             End If
         Next
 

@@ -1,0 +1,50 @@
+Namespace ZalreVia
+''' <summary>
+''' 时钟显示区每秒重画一次模拟时钟；右键菜单打开万年历、关于窗口或退出程序。
+''' </summary>
+Public Class 主窗口
+    Private Sub 时钟计时器_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles 时钟计时器.Tick
+        时钟显示区.Invalidate()
+    End Sub
+
+    Private Sub 时钟显示区_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles 时钟显示区.Paint
+        Dim g As Graphics = e.Graphics
+        Dim 时间 As Date = Now
+        ClockOverlay.ClockRenderer.Radius = Math.Min(时钟显示区.Width, 时钟显示区.Height) / 2 - 5
+        ClockOverlay.ClockRenderer.CenterX = 时钟显示区.Width / 2
+        ClockOverlay.ClockRenderer.CenterY = 时钟显示区.Height / 2
+        ClockOverlay.ClockRenderer.UpdateHands(时间.Hour, 时间.Minute, 时间.Second)
+        Dim r As Single = ClockOverlay.ClockRenderer.Radius
+        Dim cx As Single = ClockOverlay.ClockRenderer.CenterX
+        Dim cy As Single = ClockOverlay.ClockRenderer.CenterY
+        '表盘与 12 个刻度
+        g.DrawEllipse(Pens.Black, cx - r, cy - r, 2 * r, 2 * r)
+        For i As Integer = 0 To 11
+            Dim 角 As Double = i * Math.PI / 6
+            g.DrawLine(Pens.Black, CSng(cx + 0.9 * r * Math.Cos(角)), CSng(cy + 0.9 * r * Math.Sin(角)), CSng(cx + r * Math.Cos(角)), CSng(cy + r * Math.Sin(角)))
+        Next
+        '影子
+        g.FillPolygon(Brushes.LightGray, ClockOverlay.ClockRenderer.HourHandPoints)
+        g.FillPolygon(Brushes.LightGray, ClockOverlay.ClockRenderer.OffsetHandPoints)
+        g.DrawLine(Pens.LightGray, ClockOverlay.ClockRenderer.OffsetHourTailX, ClockOverlay.ClockRenderer.OffsetHourTailY, ClockOverlay.ClockRenderer.OffsetHourTipX, ClockOverlay.ClockRenderer.OffsetHourTipY)
+        ' UpdateHands 的 Second… 值随小时走，Hour… 值随秒走。
+        g.FillPolygon(Brushes.Black, ClockOverlay.ClockRenderer.SecondHandPoints)
+        g.FillPolygon(Brushes.DarkBlue, ClockOverlay.ClockRenderer.MinuteHandPoints)
+        g.DrawLine(Pens.Red, ClockOverlay.ClockRenderer.HourTailX, ClockOverlay.ClockRenderer.HourTailY, ClockOverlay.ClockRenderer.HourTipX, ClockOverlay.ClockRenderer.HourTipY)
+    End Sub
+
+    Private Sub 万年历菜单项_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 万年历菜单项.Click
+        Dim 万年历 As New 万年历窗口
+        万年历.Show()
+    End Sub
+
+    Private Sub 关于菜单项_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 关于菜单项.Click
+        Dim 关于 As New 关于窗口
+        关于.Show()
+    End Sub
+
+    Private Sub 退出菜单项_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 退出菜单项.Click
+        Close()
+    End Sub
+End Class
+End Namespace
