@@ -88,9 +88,8 @@ Module 中国农历
     End Function
 
     Public Function 获取公历节日(ByVal 日期 As Date) As String
-        Dim 名称 As String = ""
-        公历节日表.TryGetValue(日期.Month * 100 + 日期.Day, 名称)
-        Return If(名称, "")
+        Dim 名称 As String = Nothing
+        Return If(公历节日表.TryGetValue(日期.Month * 100 + 日期.Day, 名称), 名称, "")
     End Function
 
     ''' <summary>
@@ -101,9 +100,8 @@ Module 中国农历
         Dim 月 As Integer = 农历月份(日期, 闰月)
         If 闰月 Then Return ""
         If 农历.GetMonth(日期.AddDays(1)) = 1 AndAlso 农历.GetDayOfMonth(日期.AddDays(1)) = 1 Then Return "除夕"
-        Dim 名称 As String = ""
-        农历节日表.TryGetValue(月 * 100 + 农历.GetDayOfMonth(日期), 名称)
-        Return If(名称, "")
+        Dim 名称 As String = Nothing
+        Return If(农历节日表.TryGetValue(月 * 100 + 农历.GetDayOfMonth(日期), 名称), 名称, "")
     End Function
 
     Public Function 获取节气(ByVal 日期 As Date) As String

@@ -9,11 +9,11 @@ Module 程序
         Dim 当前节 As String = ""
         For Each 行 As String In IO.File.ReadAllLines(文件, Text.Encoding.UTF8)
             行 = 行.Trim()
+            Dim 位置 As Integer = 行.IndexOf("=")
             If 行.StartsWith("[") AndAlso 行.EndsWith("]") Then
                 当前节 = 行.Substring(1, 行.Length - 2).Trim()
-            ElseIf 当前节 = 节 AndAlso 行.Contains("=") Then
-                Dim 位置 As Integer = 行.IndexOf("=")
-                If 行.Substring(0, 位置).Trim() = 键 Then Return 行.Substring(位置 + 1).Trim()
+            ElseIf 当前节 = 节 AndAlso 位置 >= 0 AndAlso 行.Substring(0, 位置).Trim() = 键 Then
+                Return 行.Substring(位置 + 1).Trim()
             End If
         Next
         Return 默认值

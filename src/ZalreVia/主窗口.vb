@@ -10,13 +10,13 @@ Public Class 主窗口
     Private Sub 时钟显示区_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles 时钟显示区.Paint
         Dim g As Graphics = e.Graphics
         Dim 时间 As Date = Now
-        ClockOverlay.ClockRenderer.Radius = Math.Min(时钟显示区.Width, 时钟显示区.Height) / 2 - 5
-        ClockOverlay.ClockRenderer.CenterX = 时钟显示区.Width / 2
-        ClockOverlay.ClockRenderer.CenterY = 时钟显示区.Height / 2
+        Dim r As Single = Math.Min(时钟显示区.Width, 时钟显示区.Height) / 2 - 5
+        Dim cx As Single = 时钟显示区.Width / 2
+        Dim cy As Single = 时钟显示区.Height / 2
+        ClockOverlay.ClockRenderer.Radius = r
+        ClockOverlay.ClockRenderer.CenterX = cx
+        ClockOverlay.ClockRenderer.CenterY = cy
         ClockOverlay.ClockRenderer.UpdateHands(时间.Hour, 时间.Minute, 时间.Second)
-        Dim r As Single = ClockOverlay.ClockRenderer.Radius
-        Dim cx As Single = ClockOverlay.ClockRenderer.CenterX
-        Dim cy As Single = ClockOverlay.ClockRenderer.CenterY
         '表盘与 12 个刻度
         g.DrawEllipse(Pens.Black, cx - r, cy - r, 2 * r, 2 * r)
         For i As Integer = 0 To 11

@@ -13,8 +13,15 @@ Public Class 万年历窗口Tests
         Return 万年历
     End Function
 
+    ''' <summary>
+    ''' 日期在月历中的格序：行 = 格 \ 7，列 = 格 Mod 7（列 0 为星期日）。
+    ''' </summary>
+    Private Function 格序(ByVal 日期 As Date) As Integer
+        Return Weekday(New Date(日期.Year, 日期.Month, 1)) - 2 + 日期.Day
+    End Function
+
     Private Sub 单击(ByVal 万年历 As ZalreVia.万年历窗口, ByVal 日期 As Date)
-        Dim 格 As Integer = Weekday(New Date(日期.Year, 日期.Month, 1)) - 2 + 日期.Day
+        Dim 格 As Integer = 格序(日期)
         调用(万年历.Panel2, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, (格 Mod 7) * 80 + 40, 30 + (格 \ 7) * 60 + 30, 0))
         万年历.Panel2.Refresh()
     End Sub
@@ -23,7 +30,7 @@ Public Class 万年历窗口Tests
     ''' 格子里所选日期的圆圈（巧克力色）左端一点。
     ''' </summary>
     Private Function 有圆圈(ByVal 万年历 As ZalreVia.万年历窗口, ByVal 日期 As Date) As Boolean
-        Dim 格 As Integer = Weekday(New Date(日期.Year, 日期.Month, 1)) - 2 + 日期.Day
+        Dim 格 As Integer = 格序(日期)
         Dim 图 As New Bitmap(万年历.Panel2.Width, 万年历.Panel2.Height)
         万年历.Panel2.DrawToBitmap(图, New Rectangle(Point.Empty, 图.Size))
         Dim 色 = 图.GetPixel(5 + (格 Mod 7) * 80, 37 + (格 \ 7) * 60 + 14)
