@@ -138,7 +138,7 @@ Partial Public Class 万年历窗口
         If k.CtrlKeyDown Then
             Dim mx As Integer
             mx = Math.Abs(DateDiff("d", today, mlnow))
-            If mx <> 0 Then MsgBox(Format(today, "yyyy年fMM月dd日") & " 距离 " & Format(mlnow, "yyyy年fMM月dd日") & " 还有 " & CStr(mx) & " 天", MsgBoxStyle.Information, "温馨提示")
+            If mx <> 0 Then MsgBox(Format(today, "yyyy年MM月dd日") & " 距离 " & Format(mlnow, "yyyy年MM月dd日") & " 还有 " & CStr(mx) & " 天", MsgBoxStyle.Information, "温馨提示")
         End If
         ' The clicked date becomes the anchor for the next Ctrl-click distance.
         today = mlnow
@@ -184,14 +184,14 @@ Partial Public Class 万年历窗口
                 tooltipyi = yicall
                 If IsDate(yicall) Then
                     If yicall.Year < 1902 Or yicall.Year > 2099 Then
-                        Me.工具提示控件.SetToolTip(Panel2, Format(yicall, "yyyy年fMM月dd日") & "     " & 系统.星期(yicall) & vbCrLf _
+                        Me.工具提示控件.SetToolTip(Panel2, Format(yicall, "yyyy年MM月dd日") & "     " & 系统.星期(yicall) & vbCrLf _
                         & "农历：" & 获取农历月(yicall) & "月" & 获取农历日(yicall))
                     ElseIf 获取公历节日(yicall) = "" Then
-                        Me.工具提示控件.SetToolTip(Panel2, Format(yicall, "yyyy年fMM月dd日") & "     " & 系统.星期(yicall) & vbCrLf & _
+                        Me.工具提示控件.SetToolTip(Panel2, Format(yicall, "yyyy年MM月dd日") & "     " & 系统.星期(yicall) & vbCrLf & _
                         "农历：" & 获取农历干支年(yicall) + "     " + 获取农历月(yicall) + 获取农历日(yicall) & vbCrLf & _
                         获取干支月(yicall) + "     " + 获取干支日(yicall))
                     Else
-                        Me.工具提示控件.SetToolTip(Panel2, Format(yicall, "yyyy年fMM月dd日") & "     " & 系统.星期(yicall) & vbCrLf & _
+                        Me.工具提示控件.SetToolTip(Panel2, Format(yicall, "yyyy年MM月dd日") & "     " & 系统.星期(yicall) & vbCrLf & _
                         "农历：" & 获取农历干支年(yicall) + "     " + 获取农历月(yicall) + 获取农历日(yicall) & vbCrLf & _
                         获取干支月(yicall) + "     " + 获取干支日(yicall) & vbCrLf & _
                         获取公历节日(yicall))
@@ -323,7 +323,7 @@ Partial Public Class 万年历窗口
         Label2.Text = mlnow.Day & "日"
         Label7.Text = 系统.星期(mlnow)
         Label3.Text = 获取农历干支年(mlnow) & "年 " & 获取农历月(mlnow) & 获取农历日(mlnow)
-        Label4.Text = 获取干支月(mlnow) & "年 " & 获取干支日(mlnow)
+        Label4.Text = 获取干支月(mlnow) & " " & 获取干支日(mlnow)
         Label5.Text = 获取公历节日(mlnow)
         Dim fm As DateTime = CDate(Format(mlnow, "yyyy-MM-dd"))
         ' The 子时 label is computed from the previous day, as the tooltip on Label6 explains.

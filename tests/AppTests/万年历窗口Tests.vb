@@ -43,11 +43,15 @@ Public Class 万年历窗口Tests
         Assert.Equal("14日", 万年历.Label2.Text)
         Assert.Equal("星期三", 万年历.Label7.Text)
         Assert.Equal("甲辰年 正月初五", 万年历.Label3.Text)
-        Assert.Equal("丙寅月年 戊申日", 万年历.Label4.Text)
+        Assert.Equal("丙寅月 戊申日", 万年历.Label4.Text)
         Assert.Equal("情人节", 万年历.Label5.Text)
         Assert.Equal("时辰(子时)庚子时", 万年历.Label6.Text)
         Assert.Equal(12, 万年历.时辰框.Items.Count)
         Assert.Equal("辛亥时", 万年历.时辰框.Items(11))
+        Dim 格 As Integer = 格序(New Date(2024, 2, 14))
+        调用(万年历.Panel2, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, (格 Mod 7) * 80 + 40, 30 + (格 \ 7) * 60 + 30, 0))
+        Dim 提示 As ToolTip = GetType(ZalreVia.万年历窗口).GetProperty("工具提示控件", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(万年历)
+        Assert.StartsWith("2024年02月14日", 提示.GetToolTip(万年历.Panel2))
         万年历.Close()
     End Sub
 
