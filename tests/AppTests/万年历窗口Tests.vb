@@ -20,9 +20,17 @@ Public Class 万年历窗口Tests
         Return Weekday(New Date(日期.Year, 日期.Month, 1)) - 2 + 日期.Day
     End Function
 
-    Private Sub 单击(ByVal 万年历 As ZalreVia.万年历窗口, ByVal 日期 As Date)
+    ''' <summary>
+    ''' 日期所在格子的中点：格子 80×60，在 30 高的星期行之下。
+    ''' </summary>
+    Private Function 格中点(ByVal 日期 As Date) As Point
         Dim 格 As Integer = 格序(日期)
-        调用(万年历.Panel2, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, (格 Mod 7) * 80 + 40, 30 + (格 \ 7) * 60 + 30, 0))
+        Return New Point((格 Mod 7) * 80 + 40, 30 + (格 \ 7) * 60 + 30)
+    End Function
+
+    Private Sub 单击(ByVal 万年历 As ZalreVia.万年历窗口, ByVal 日期 As Date)
+        Dim 点 As Point = 格中点(日期)
+        调用(万年历.Panel2, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 点.X, 点.Y, 0))
         万年历.Panel2.Refresh()
     End Sub
 
@@ -48,8 +56,8 @@ Public Class 万年历窗口Tests
         Assert.Equal("时辰(子时)庚子时", 万年历.Label6.Text)
         Assert.Equal(12, 万年历.时辰框.Items.Count)
         Assert.Equal("辛亥时", 万年历.时辰框.Items(11))
-        Dim 格 As Integer = 格序(New Date(2024, 2, 14))
-        调用(万年历.Panel2, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, (格 Mod 7) * 80 + 40, 30 + (格 \ 7) * 60 + 30, 0))
+        Dim 点 As Point = 格中点(New Date(2024, 2, 14))
+        调用(万年历.Panel2, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 点.X, 点.Y, 0))
         Dim 提示 As ToolTip = GetType(ZalreVia.万年历窗口).GetProperty("工具提示控件", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(万年历)
         Assert.StartsWith("2024年02月14日", 提示.GetToolTip(万年历.Panel2))
         万年历.Close()
