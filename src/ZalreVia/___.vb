@@ -10,6 +10,7 @@ Public Class 热键框
 
     Inherits TextBox
     Private Declare Auto Function LoadLibrary Lib "kernel32.dll" Alias "LoadLibrary" (ByVal lpFileName As String) As IntPtr
+    Private Declare Function FreeLibrary Lib "kernel32.dll" (ByVal hLibModule As IntPtr) As Boolean
 
     Public Sub New()
         MyBase.New()
@@ -27,9 +28,11 @@ Public Class 热键框
             Dim cp As CreateParams = MyBase.CreateParams
             ' WS_EX_TRANSPARENT and the "Edit" window class are applied only when LoadLibrary
             ' returns a nonzero handle. Otherwise the base CreateParams are used unchanged.
-            If LoadLibrary("User32.dll") <> New IntPtr(0) Then
+            Dim 库 As IntPtr = LoadLibrary("User32.dll")
+            If 库 <> New IntPtr(0) Then
                 cp.ExStyle = cp.ExStyle Or WS_EX_TRANSPARENT
                 cp.ClassName = "Edit"
+                FreeLibrary(库)
             End If
             Return cp
         End Get
@@ -193,7 +196,7 @@ Public Class 热键框
                     Text = "="
                     hotkeyB = keyValue
                 Case 220
-                    Text = "/"
+                    Text = "\"
                     hotkeyB = keyValue
                 Case 219
                     Text = "["
@@ -214,7 +217,7 @@ Public Class 热键框
                     Text = ","
                     hotkeyB = keyValue
                 Case 191
-                    Text = "Num/"
+                    Text = "/"
                     hotkeyB = keyValue
             End Select
             ' 0 means no modifier goes with hotkeyB.
@@ -324,7 +327,7 @@ Public Class 热键框
                         Text += "="
                         hotkeyB = keyValue
                     Case 220
-                        Text += "/"
+                        Text += "\"
                         hotkeyB = keyValue
                     Case 219
                         Text += "["
@@ -345,7 +348,7 @@ Public Class 热键框
                         Text += ","
                         hotkeyB = keyValue
                     Case 191
-                        Text += "Num/"
+                        Text += "/"
                         hotkeyB = keyValue
                 End Select
             End If

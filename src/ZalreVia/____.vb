@@ -32,7 +32,9 @@ Public Class 关于窗口
 
     Private Sub 关于窗口_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' The labels have transparent backgrounds, so this gradient shows behind them.
-        e.Graphics.FillRectangle(New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.LawnGreen, Color.BlueViolet, Drawing2D.LinearGradientMode.Horizontal), Me.ClientRectangle)
+        Using 画刷 As New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.LawnGreen, Color.BlueViolet, Drawing2D.LinearGradientMode.Horizontal)
+            e.Graphics.FillRectangle(画刷, Me.ClientRectangle)
+        End Using
     End Sub
 
     Private Sub Label_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.Click, Label3.Click, Label5.Click

@@ -106,10 +106,10 @@ Partial Public Class 万年历窗口
         Next
         startdate = New DateTime(CInt(年份框.SelectedItem.ToString), CInt(月份框.SelectedItem.ToString), 1)
         mdays = CInt((startdate.AddMonths(1) - startdate).TotalDays)
-        ' When the old day does not exist in the newly chosen month, adding that month's length
-        ' moves it back into range. For example, 2023-01-31 with February 2023 chosen (28 days)
+        ' When the old day does not exist in the newly chosen month, it moves back to that month's
+        ' last day. For example, 2023-01-31 with February 2023 chosen (28 days)
         ' becomes 2023-02-28, so the date built on the next line keeps day 28.
-        If mlnow.Day > mdays Then mlnow = mlnow.AddDays(mdays)
+        If mlnow.Day > mdays Then mlnow = startdate.AddDays(mdays - 1)
         mlnow = DateTime.Parse(Str(年份框.SelectedItem.ToString) + "-" + Str(月份框.SelectedItem.ToString) + "-" + Str(mlnow.Day))
         ' hlbg stays empty until this repaint refills it, so a click or hover in between finds no
         ' date.
@@ -485,8 +485,11 @@ Partial Public Class 万年历窗口
                 下一年()
             Case Keys.Subtract
                 上一年()
+            Case Else
+                Return MyBase.ProcessDialogKey(keyData)
         End Select
-        ' Returning False lets every key continue to its default handling.
+        ' The keys above return False and go on to the focused control; the others (Tab, Enter,
+        ' Escape) get the base dialog handling.
         Return False
     End Function
 

@@ -87,6 +87,12 @@ Public Class 万年历窗口Tests
         Assert.Equal(2025, 万年历.年份框.SelectedItem)
         万年历.Panel2.Refresh()
         Assert.True(有圆圈(万年历, New Date(2025, 1, 14)))
+        单击(万年历, New Date(2025, 1, 31))
+        ClockOverlay.ClockRenderer.IsVisible = True
+        万年历.月份框.SelectedIndex = 3
+        ClockOverlay.ClockRenderer.IsVisible = False
+        万年历.Panel2.Refresh()
+        Assert.Equal("30日", 万年历.Label2.Text)
         万年历.Close()
     End Sub
 
