@@ -1,17 +1,24 @@
 Public Class 万年历窗口Tests
     ''' <summary>
-    ''' 从菜单打开万年历，用年份框、月份框选定 年-月（与框获得焦点时一样），再单击 日 所在的格子。
+    ''' 从菜单打开万年历，选定 年-月，再单击 日 所在的格子。
     ''' </summary>
     Private Function 打开并选定(ByVal 年 As Integer, ByVal 月 As Integer, ByVal 日 As Integer) As ZalreVia.万年历窗口
         Dim 万年历 = 从菜单打开(Of ZalreVia.万年历窗口)(Global.My.Forms.主窗口.万年历菜单项)
+        选定年月(万年历, 年, 月)
+        单击(万年历, New Date(年, 月, 日))
+        Return 万年历
+    End Function
+
+    ''' <summary>
+    ''' 用年份框、月份框选定 年-月，与框获得焦点时一样。
+    ''' </summary>
+    Private Sub 选定年月(ByVal 万年历 As ZalreVia.万年历窗口, ByVal 年 As Integer, ByVal 月 As Integer)
         ClockOverlay.ClockRenderer.IsVisible = True
         万年历.年份框.SelectedIndex = 年 - 1902
         万年历.月份框.SelectedIndex = 月 - 1
         ClockOverlay.ClockRenderer.IsVisible = False
         万年历.Panel2.Refresh()
-        单击(万年历, New Date(年, 月, 日))
-        Return 万年历
-    End Function
+    End Sub
 
     ''' <summary>
     ''' 日期在月历中的格序：行 = 格 \ 7，列 = 格 Mod 7（列 0 为星期日）。
@@ -88,10 +95,7 @@ Public Class 万年历窗口Tests
         万年历.Panel2.Refresh()
         Assert.True(有圆圈(万年历, New Date(2025, 1, 14)))
         单击(万年历, New Date(2025, 1, 31))
-        ClockOverlay.ClockRenderer.IsVisible = True
-        万年历.月份框.SelectedIndex = 3
-        ClockOverlay.ClockRenderer.IsVisible = False
-        万年历.Panel2.Refresh()
+        选定年月(万年历, 2025, 4)
         Assert.Equal("30日", 万年历.Label2.Text)
         万年历.Close()
     End Sub
