@@ -5,17 +5,17 @@ Module ClockRenderer
         FooterText, HintText As String
     Public CenterX, CenterY, OffsetCenterX, OffsetCenterY, ScaleFactor, _
     Radius, MinuteHandLength, HourHandLength, TailLength, MinuteTailLength, HourTailLength, _
-    SecondHandWidth, MinuteHandWidth, HourHandWidth, HourAngle, MinuteAngle, SecondAngle, _
-    HourAngleOffset, MinuteAngleEnd, MinuteAngleStart, SecondAngleEnd, SecondAngleStart, HourCos, _
-    HourSin, MinuteCos, MinuteSin, SecondCos, SecondSin, HourOffsetCos, _
-    HourOffsetSin, HourTailX, HourTailY, MinuteTailX, MinuteTailY, SecondTailX, _
-    SecondTailY, HourOffsetTailX, HourOffsetTailY, HourTipX, HourTipY, MinuteTipX, _
-    MinuteTipY, SecondTipX, SecondTipY, HourOffsetTipX, HourOffsetTipY As Single
-    Public SecondHandPoints(3), MinuteHandPoints(3), HourHandPoints(3), OffsetHandPoints(3) As PointF
-    Public OffsetHourTailX, OffsetHourTailY, OffsetMinuteTailX, OffsetMinuteTailY, OffsetSecondTailX, _
-        OffsetSecondTailY, OffsetHourOffsetTailX, OffsetHourOffsetTailY, OffsetHourTipX, OffsetHourTipY, _
-        OffsetMinuteTipX, OffsetMinuteTipY, OffsetSecondTipX, OffsetSecondTipY, OffsetHourOffsetTipX, _
-        OffsetHourOffsetTipY As Single
+    SecondHandWidth, MinuteHandWidth, HourHandWidth, SecondAngle, MinuteAngle, HourAngle, _
+    SecondAngleOffset, MinuteAngleEnd, MinuteAngleStart, HourAngleEnd, HourAngleStart, SecondCos, _
+    SecondSin, MinuteCos, MinuteSin, HourCos, HourSin, SecondOffsetCos, _
+    SecondOffsetSin, SecondTailX, SecondTailY, MinuteTailX, MinuteTailY, HourTailX, _
+    HourTailY, SecondOffsetTailX, SecondOffsetTailY, SecondTipX, SecondTipY, MinuteTipX, _
+    MinuteTipY, HourTipX, HourTipY, SecondOffsetTipX, SecondOffsetTipY As Single
+    Public HourHandPoints(3), MinuteHandPoints(3), OffsetHourHandPoints(3), OffsetMinuteHandPoints(3) As PointF
+    Public OffsetSecondTailX, OffsetSecondTailY, OffsetMinuteTailX, OffsetMinuteTailY, OffsetHourTailX, _
+        OffsetHourTailY, OffsetSecondOffsetTailX, OffsetSecondOffsetTailY, OffsetSecondTipX, OffsetSecondTipY, _
+        OffsetMinuteTipX, OffsetMinuteTipY, OffsetHourTipX, OffsetHourTipY, OffsetSecondOffsetTipX, _
+        OffsetSecondOffsetTipY As Single
     Public HourPen, MinutePen, SecondPen, TickPen, ShadowPen, _
         FramePen As Pen
     Public HourColor, MinuteColor, SecondColor, BackgroundColor As Color
@@ -28,11 +28,11 @@ Module ClockRenderer
     Public ScreenHeight As Integer = Screen.PrimaryScreen.Bounds.Height
     Public StartupPath As String = Application.StartupPath & ""
     Public AssetPath, ConfigPath As String
-    Public IsVisible, IsDragging, IsTopMost As Boolean
+    Public IsYearMonthBoxFocused, IsDragging, IsTopMost As Boolean
 
     Public LastMessage As String
     Public HotKeyId As Integer
-    Public IsHotKeyRegistered, IsLayered, IsInitialized, IsAnimating, IsClickThrough, _
+    Public IsHotKeyRegistered, IsLayered, IsCalendarOpen, IsAboutOpen, IsClickThrough, _
         IsHidden As Boolean
     Public MouseX, MouseY As Integer
     Public TimeFormat, DateFormat, FontName As String
@@ -119,46 +119,46 @@ Module ClockRenderer
             HourHandWidth = 0.12 * HourHandLength
             ' Driven by seconds at pi/30 per second, one turn per minute. The -15 turns second 0
             ' straight up: -pi/2 puts the tip at (CenterX, CenterY - Radius).
-            HourAngle = ((seconds - 15) / 30) * 3.14159265
+            SecondAngle = ((seconds - 15) / 30) * 3.14159265
             MinuteAngle = (minutes + seconds / 60 - 15) / 30 * 3.14159265
             ' Driven by hours plus the minute fraction at pi/6 per hour, so it repeats every 12
             ' hours and 0-23 input works. At 3:00 it is -2pi and points right.
-            SecondAngle = (hours + minutes / 60 - 15) / 6 * 3.14159265
-            ' Sits 0.2 of a one-second step behind HourAngle, 1.2 degrees counterclockwise.
-            HourAngleOffset = ((seconds - 15) / 30 * 3.14159265) - 0.2 * 3.14159265 / 30
+            HourAngle = (hours + minutes / 60 - 15) / 6 * 3.14159265
+            ' Sits 0.2 of a one-second step behind SecondAngle, 1.2 degrees counterclockwise.
+            SecondAngleOffset = ((seconds - 15) / 30 * 3.14159265) - 0.2 * 3.14159265 / 30
             ' These are MinuteAngle - pi/2 and MinuteAngle - 3pi/2 (same as + pi/2), the two
             ' perpendiculars that place the side corners.
             MinuteAngleEnd = (minutes + seconds / 60 - 30) / 30 * 3.14159265
             MinuteAngleStart = (minutes + seconds / 60 - 60) / 30 * 3.14159265
             ' Over 6 the shifts are -2.5pi and -7.5pi, which equal -pi/2 and +pi/2 modulo 2pi.
-            SecondAngleEnd = (hours + minutes / 60 - 30) / 6 * 3.14159265
-            SecondAngleStart = (hours + minutes / 60 - 60) / 6 * 3.14159265
-            HourCos = Math.Cos(HourAngle)
-            HourSin = Math.Sin(HourAngle)
-            MinuteCos = Math.Cos(MinuteAngle)
-            MinuteSin = Math.Sin(MinuteAngle)
+            HourAngleEnd = (hours + minutes / 60 - 30) / 6 * 3.14159265
+            HourAngleStart = (hours + minutes / 60 - 60) / 6 * 3.14159265
             SecondCos = Math.Cos(SecondAngle)
             SecondSin = Math.Sin(SecondAngle)
-            HourOffsetCos = Math.Cos(HourAngleOffset)
-            HourOffsetSin = Math.Sin(HourAngleOffset)
+            MinuteCos = Math.Cos(MinuteAngle)
+            MinuteSin = Math.Sin(MinuteAngle)
+            HourCos = Math.Cos(HourAngle)
+            HourSin = Math.Sin(HourAngle)
+            SecondOffsetCos = Math.Cos(SecondAngleOffset)
+            SecondOffsetSin = Math.Sin(SecondAngleOffset)
             ' Tails subtract, so each one points opposite its tip.
-            HourTailX = CenterX - (TailLength * HourCos)
-            HourTailY = CenterY - (TailLength * HourSin)
+            SecondTailX = CenterX - (TailLength * SecondCos)
+            SecondTailY = CenterY - (TailLength * SecondSin)
             MinuteTailX = CenterX - (MinuteTailLength * MinuteCos)
             MinuteTailY = CenterY - (MinuteTailLength * MinuteSin)
-            SecondTailX = CenterX - (HourTailLength * SecondCos)
-            SecondTailY = CenterY - (HourTailLength * SecondSin)
-            HourOffsetTailX = CenterX - (TailLength * HourOffsetCos)
-            HourOffsetTailY = CenterY - (TailLength * HourOffsetSin)
+            HourTailX = CenterX - (HourTailLength * HourCos)
+            HourTailY = CenterY - (HourTailLength * HourSin)
+            SecondOffsetTailX = CenterX - (TailLength * SecondOffsetCos)
+            SecondOffsetTailY = CenterY - (TailLength * SecondOffsetSin)
             ' The seconds-driven line and its offset twin run the full Radius.
-            HourTipX = CenterX + (Radius * HourCos)
-            HourTipY = CenterY + (Radius * HourSin)
+            SecondTipX = CenterX + (Radius * SecondCos)
+            SecondTipY = CenterY + (Radius * SecondSin)
             MinuteTipX = CenterX + (MinuteHandLength * MinuteCos)
             MinuteTipY = CenterY + (MinuteHandLength * MinuteSin)
-            SecondTipX = CenterX + (HourHandLength * SecondCos)
-            SecondTipY = CenterY + (HourHandLength * SecondSin)
-            HourOffsetTipX = CenterX + (Radius * HourOffsetCos)
-            HourOffsetTipY = CenterY + (Radius * HourOffsetSin)
+            HourTipX = CenterX + (HourHandLength * HourCos)
+            HourTipY = CenterY + (HourHandLength * HourSin)
+            SecondOffsetTipX = CenterX + (Radius * SecondOffsetCos)
+            SecondOffsetTipY = CenterY + (Radius * SecondOffsetSin)
             ' Order is tip, side, tail, other side, so the outline goes round without crossing.
             ' Indexes 1 and 3 must stay on opposite sides.
             MinuteHandPoints(0).X = MinuteTipX
@@ -170,53 +170,53 @@ Module ClockRenderer
             MinuteHandPoints(1).X = CenterX + ((HandWidth + Acss) * Math.Cos(MinuteAngleStart))
             MinuteHandPoints(1).Y = CenterY + ((HandWidth + Acss) * Math.Sin(MinuteAngleStart))
 
-            SecondHandPoints(0).X = SecondTipX
-            SecondHandPoints(0).Y = SecondTipY
-            SecondHandPoints(2).X = SecondTailX
-            SecondHandPoints(2).Y = SecondTailY
-            SecondHandPoints(3).X = CenterX + ((HandWidth + Acss) * Math.Cos(SecondAngleEnd))
-            SecondHandPoints(3).Y = CenterY + ((HandWidth + Acss) * Math.Sin(SecondAngleEnd))
-            SecondHandPoints(1).X = CenterX + ((HandWidth + Acss) * Math.Cos(SecondAngleStart))
-            SecondHandPoints(1).Y = CenterY + ((HandWidth + Acss) * Math.Sin(SecondAngleStart))
+            HourHandPoints(0).X = HourTipX
+            HourHandPoints(0).Y = HourTipY
+            HourHandPoints(2).X = HourTailX
+            HourHandPoints(2).Y = HourTailY
+            HourHandPoints(3).X = CenterX + ((HandWidth + Acss) * Math.Cos(HourAngleEnd))
+            HourHandPoints(3).Y = CenterY + ((HandWidth + Acss) * Math.Sin(HourAngleEnd))
+            HourHandPoints(1).X = CenterX + ((HandWidth + Acss) * Math.Cos(HourAngleStart))
+            HourHandPoints(1).Y = CenterY + ((HandWidth + Acss) * Math.Sin(HourAngleStart))
 
 
             ' Shadow of the minute polygon, the same shape rebuilt around the offset centre.
-            OffsetHandPoints(0).X = OffsetCenterX + MinuteHandLength * MinuteCos
-            OffsetHandPoints(0).Y = OffsetCenterY + MinuteHandLength * MinuteSin
-            OffsetHandPoints(2).X = OffsetCenterX - MinuteTailLength * MinuteCos
-            OffsetHandPoints(2).Y = OffsetCenterY - MinuteTailLength * MinuteSin
-            OffsetHandPoints(3).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(MinuteAngleEnd))
-            OffsetHandPoints(3).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(MinuteAngleEnd))
-            OffsetHandPoints(1).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(MinuteAngleStart))
-            OffsetHandPoints(1).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(MinuteAngleStart))
+            OffsetMinuteHandPoints(0).X = OffsetCenterX + MinuteHandLength * MinuteCos
+            OffsetMinuteHandPoints(0).Y = OffsetCenterY + MinuteHandLength * MinuteSin
+            OffsetMinuteHandPoints(2).X = OffsetCenterX - MinuteTailLength * MinuteCos
+            OffsetMinuteHandPoints(2).Y = OffsetCenterY - MinuteTailLength * MinuteSin
+            OffsetMinuteHandPoints(3).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(MinuteAngleEnd))
+            OffsetMinuteHandPoints(3).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(MinuteAngleEnd))
+            OffsetMinuteHandPoints(1).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(MinuteAngleStart))
+            OffsetMinuteHandPoints(1).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(MinuteAngleStart))
 
             ' This polygon is built around the offset centre, not CenterX/CenterY.
-            HourHandPoints(0).X = OffsetCenterX + HourHandLength * SecondCos
-            HourHandPoints(0).Y = OffsetCenterY + HourHandLength * SecondSin
-            HourHandPoints(2).X = OffsetCenterX - HourTailLength * SecondCos
-            HourHandPoints(2).Y = OffsetCenterY - HourTailLength * SecondSin
-            HourHandPoints(3).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(SecondAngleEnd))
-            HourHandPoints(3).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(SecondAngleEnd))
-            HourHandPoints(1).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(SecondAngleStart))
-            HourHandPoints(1).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(SecondAngleStart))
+            OffsetHourHandPoints(0).X = OffsetCenterX + HourHandLength * HourCos
+            OffsetHourHandPoints(0).Y = OffsetCenterY + HourHandLength * HourSin
+            OffsetHourHandPoints(2).X = OffsetCenterX - HourTailLength * HourCos
+            OffsetHourHandPoints(2).Y = OffsetCenterY - HourTailLength * HourSin
+            OffsetHourHandPoints(3).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(HourAngleEnd))
+            OffsetHourHandPoints(3).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(HourAngleEnd))
+            OffsetHourHandPoints(1).X = OffsetCenterX + ((HandWidth + Acss) * Math.Cos(HourAngleStart))
+            OffsetHourHandPoints(1).Y = OffsetCenterY + ((HandWidth + Acss) * Math.Sin(HourAngleStart))
 
             ' Each value equals its unshifted twin plus Radius * 0.018 on both axes.
-            OffsetHourTailX = OffsetCenterX - (TailLength * HourCos)
-            OffsetHourTailY = OffsetCenterY - (TailLength * HourSin)
+            OffsetSecondTailX = OffsetCenterX - (TailLength * SecondCos)
+            OffsetSecondTailY = OffsetCenterY - (TailLength * SecondSin)
             OffsetMinuteTailX = OffsetCenterX - (MinuteTailLength * MinuteCos)
             OffsetMinuteTailY = OffsetCenterY - (MinuteTailLength * MinuteSin)
-            OffsetSecondTailX = OffsetCenterX - (HourTailLength * SecondCos)
-            OffsetSecondTailY = OffsetCenterY - (HourTailLength * SecondSin)
-            OffsetHourOffsetTailX = OffsetCenterX - (TailLength * HourOffsetCos)
-            OffsetHourOffsetTailY = OffsetCenterY - (TailLength * HourOffsetSin)
-            OffsetHourTipX = OffsetCenterX + (Radius * HourCos)
-            OffsetHourTipY = OffsetCenterY + (Radius * HourSin)
+            OffsetHourTailX = OffsetCenterX - (HourTailLength * HourCos)
+            OffsetHourTailY = OffsetCenterY - (HourTailLength * HourSin)
+            OffsetSecondOffsetTailX = OffsetCenterX - (TailLength * SecondOffsetCos)
+            OffsetSecondOffsetTailY = OffsetCenterY - (TailLength * SecondOffsetSin)
+            OffsetSecondTipX = OffsetCenterX + (Radius * SecondCos)
+            OffsetSecondTipY = OffsetCenterY + (Radius * SecondSin)
             OffsetMinuteTipX = OffsetCenterX + (MinuteHandLength * MinuteCos)
             OffsetMinuteTipY = OffsetCenterY + (MinuteHandLength * MinuteSin)
-            OffsetSecondTipX = OffsetCenterX + (HourHandLength * SecondCos)
-            OffsetSecondTipY = OffsetCenterY + (HourHandLength * SecondSin)
-            OffsetHourOffsetTipX = OffsetCenterX + (Radius * HourOffsetCos)
-            OffsetHourOffsetTipY = OffsetCenterY + (Radius * HourOffsetSin)
+            OffsetHourTipX = OffsetCenterX + (HourHandLength * HourCos)
+            OffsetHourTipY = OffsetCenterY + (HourHandLength * HourSin)
+            OffsetSecondOffsetTipX = OffsetCenterX + (Radius * SecondOffsetCos)
+            OffsetSecondOffsetTipY = OffsetCenterY + (Radius * SecondOffsetSin)
         Catch ex As Exception
 
         End Try

@@ -44,7 +44,7 @@ Partial Public Class 万年历窗口
     End Sub
 
     Private Sub 万年历窗口_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
-        ClockOverlay.ClockRenderer.IsInitialized = False
+        ClockOverlay.ClockRenderer.IsCalendarOpen = False
         My.Forms.主窗口.ContextMenuStrip = My.Forms.主窗口.右键菜单()
         My.Forms.主窗口.时钟显示区.ContextMenuStrip = My.Forms.主窗口.右键菜单()
         GC.Collect()
@@ -53,7 +53,7 @@ Partial Public Class 万年历窗口
 
     Private Sub 窗体设置_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Region = New Region(窗体.设置窗体菱角(Me, 3))
-        ClockOverlay.ClockRenderer.IsInitialized = True
+        ClockOverlay.ClockRenderer.IsCalendarOpen = True
         Dim 背景 As String = 程序.读INI("Clock设置", "背景图像", "", ClockOverlay.ClockRenderer.StartupPath)
         ' An empty or missing path leaves the default background.
         If System.IO.File.Exists(背景) Then
@@ -82,17 +82,17 @@ Partial Public Class 万年历窗口
 
     '窗体控件相关事件
     Private Sub cbm_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles 年份框.GotFocus, 月份框.GotFocus
-        ClockOverlay.ClockRenderer.IsVisible = True
+        ClockOverlay.ClockRenderer.IsYearMonthBoxFocused = True
     End Sub
     Private Sub cbm_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles 年份框.LostFocus, 月份框.LostFocus
-        ClockOverlay.ClockRenderer.IsVisible = False
+        ClockOverlay.ClockRenderer.IsYearMonthBoxFocused = False
     End Sub
 
     Private Sub cbm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 年份框.SelectedIndexChanged, 月份框.SelectedIndexChanged
-        ' IsVisible is true only while a year or month box has focus. Index changes made from code
+        ' The flag is true only while a year or month box has focus. Index changes made from code
         ' elsewhere therefore do not repaint by themselves, and the navigation routines call
         ' ChangeYearMonth explicitly.
-        If ClockOverlay.ClockRenderer.IsVisible Then Call ChangeYearMonth()
+        If ClockOverlay.ClockRenderer.IsYearMonthBoxFocused Then Call ChangeYearMonth()
     End Sub
 
 

@@ -24,13 +24,12 @@ Public Class 主窗口
             g.DrawLine(Pens.Black, CSng(cx + 0.9 * r * Math.Cos(角)), CSng(cy + 0.9 * r * Math.Sin(角)), CSng(cx + r * Math.Cos(角)), CSng(cy + r * Math.Sin(角)))
         Next
         '影子
-        g.FillPolygon(Brushes.LightGray, ClockOverlay.ClockRenderer.HourHandPoints)
-        g.FillPolygon(Brushes.LightGray, ClockOverlay.ClockRenderer.OffsetHandPoints)
-        g.DrawLine(Pens.LightGray, ClockOverlay.ClockRenderer.OffsetHourTailX, ClockOverlay.ClockRenderer.OffsetHourTailY, ClockOverlay.ClockRenderer.OffsetHourTipX, ClockOverlay.ClockRenderer.OffsetHourTipY)
-        ' UpdateHands 的 Second… 值随小时走，Hour… 值随秒走。
-        g.FillPolygon(Brushes.Black, ClockOverlay.ClockRenderer.SecondHandPoints)
+        g.FillPolygon(Brushes.LightGray, ClockOverlay.ClockRenderer.OffsetHourHandPoints)
+        g.FillPolygon(Brushes.LightGray, ClockOverlay.ClockRenderer.OffsetMinuteHandPoints)
+        g.DrawLine(Pens.LightGray, ClockOverlay.ClockRenderer.OffsetSecondTailX, ClockOverlay.ClockRenderer.OffsetSecondTailY, ClockOverlay.ClockRenderer.OffsetSecondTipX, ClockOverlay.ClockRenderer.OffsetSecondTipY)
+        g.FillPolygon(Brushes.Black, ClockOverlay.ClockRenderer.HourHandPoints)
         g.FillPolygon(Brushes.DarkBlue, ClockOverlay.ClockRenderer.MinuteHandPoints)
-        g.DrawLine(Pens.Red, ClockOverlay.ClockRenderer.HourTailX, ClockOverlay.ClockRenderer.HourTailY, ClockOverlay.ClockRenderer.HourTipX, ClockOverlay.ClockRenderer.HourTipY)
+        g.DrawLine(Pens.Red, ClockOverlay.ClockRenderer.SecondTailX, ClockOverlay.ClockRenderer.SecondTailY, ClockOverlay.ClockRenderer.SecondTipX, ClockOverlay.ClockRenderer.SecondTipY)
     End Sub
 
     Private Sub 万年历菜单项_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 万年历菜单项.Click

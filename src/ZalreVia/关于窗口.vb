@@ -8,7 +8,7 @@ Namespace ZalreVia
 ''' </summary>
 Public Class 关于窗口
     Private Sub 关于窗口_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        ClockOverlay.ClockRenderer.IsAnimating = False
+        ClockOverlay.ClockRenderer.IsAboutOpen = False
         My.Forms.主窗口.ContextMenuStrip = My.Forms.主窗口.右键菜单
         My.Forms.主窗口.时钟显示区.ContextMenuStrip = My.Forms.主窗口.右键菜单
         System.GC.Collect()
@@ -17,7 +17,7 @@ Public Class 关于窗口
     End Sub
     Private Sub 关于窗口_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Region = New Drawing.Region(Clock.窗体.设置窗体菱角(Me, 3))
-        ClockOverlay.ClockRenderer.IsAnimating = True
+        ClockOverlay.ClockRenderer.IsAboutOpen = True
         My.Forms.主窗口.ContextMenuStrip = Nothing
         My.Forms.主窗口.时钟显示区.ContextMenuStrip = Nothing
         Label1.Text = "风驰影    V" + Strings.Left(My.Application.Info.Version.ToString, 5)

@@ -13,10 +13,10 @@ Public Class 万年历窗口Tests
     ''' 用年份框、月份框选定 年-月，与框获得焦点时一样。
     ''' </summary>
     Private Sub 选定年月(ByVal 万年历 As ZalreVia.万年历窗口, ByVal 年 As Integer, ByVal 月 As Integer)
-        ClockOverlay.ClockRenderer.IsVisible = True
+        ClockOverlay.ClockRenderer.IsYearMonthBoxFocused = True
         万年历.年份框.SelectedIndex = 年 - 1902
         万年历.月份框.SelectedIndex = 月 - 1
-        ClockOverlay.ClockRenderer.IsVisible = False
+        ClockOverlay.ClockRenderer.IsYearMonthBoxFocused = False
         万年历.Panel2.Refresh()
     End Sub
 

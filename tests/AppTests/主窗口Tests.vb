@@ -6,7 +6,7 @@ Public Class 主窗口Tests
         Dim 图 As New Bitmap(主窗口.时钟显示区.Width, 主窗口.时钟显示区.Height)
         主窗口.时钟显示区.DrawToBitmap(图, New Rectangle(Point.Empty, 图.Size))
         ' 秒针（红线）压在分针上时，等下一秒再画。
-        Do While Math.Cos(ClockOverlay.ClockRenderer.HourAngle - ClockOverlay.ClockRenderer.MinuteAngle) > 0.999
+        Do While Math.Cos(ClockOverlay.ClockRenderer.SecondAngle - ClockOverlay.ClockRenderer.MinuteAngle) > 0.999
             Threading.Thread.Sleep(1000)
             主窗口.时钟显示区.DrawToBitmap(图, New Rectangle(Point.Empty, 图.Size))
         Loop
