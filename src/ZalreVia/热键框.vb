@@ -16,7 +16,7 @@ Public Class 热键框
         MyBase.New()
 
         ' Starts True so the first key press is handled as a key with no modifier.
-        shift = True
+        noModifier = True
         InitializeComponent()
 
     End Sub
@@ -83,26 +83,26 @@ Public Class 热键框
     ''' <summary>
     ''' The caret goes to the end when the box gains focus, the same as after each key.
     ''' </summary>
-    Private Sub 热键框_GotFocus(ByVal e As Object, ByVal m As EventArgs) Handles Me.GotFocus
+    Private Sub 热键框_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Me.GotFocus
         SelectionStart = Text.Length
         ScrollToCaret()
 
     End Sub
 
-    Dim shift As Boolean
+    Dim noModifier As Boolean
 
-    Private Sub 热键框_KeyDown(ByVal e As Object, ByVal m As KeyEventArgs) Handles Me.KeyDown
+    Private Sub 热键框_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
 
         Dim keyValue As Integer
         'keyValue为触发事件的键所对应的虚拟键码,  
-        keyValue = CInt(m.KeyCode)
+        keyValue = CInt(e.KeyCode)
         Dim s As New Microsoft.VisualBasic.Devices.Keyboard
-        ' The modifier state is read from the live keyboard, not from m. The field shift is True
+        ' The modifier state is read from the live keyboard, not from e, so noModifier is True
         ' only when Shift, Ctrl and Alt are all up.
         If (Not s.ShiftKeyDown) And (Not s.CtrlKeyDown) And (Not s.AltKeyDown) Then
-            shift = True
+            noModifier = True
         Else
-            shift = False
+            noModifier = False
         End If
 
         ' Backspace (8), Space (32) and Delete (46) clear the box to the placeholder, as does
@@ -112,7 +112,7 @@ Public Class 热键框
         If Text = "" Or keyValue = 8 Or keyValue = 32 Or keyValue = 46 Then Text = "无设置"
         ' With no modifier held, or with the placeholder shown, the pressed key replaces the whole
         ' text as a single key with no modifier.
-        If Text = "无设置" Or shift = True Then
+        If Text = "无设置" Or noModifier = True Then
             Select Case keyValue
                 Case 16
                     Text = "Shift"
@@ -156,13 +156,13 @@ Public Class 热键框
                 Case 48, 49, 50, 51, 52, 53, 54, 55, 56, 57
                     ' Takes the last character of the Keys name, e.g. D5 gives "5" and A gives
                     ' "A". The NumPad codes below give "NumPad7" → "Num7".
-                    Text = Strings.Right(m.KeyCode.ToString(), 1)
+                    Text = Strings.Right(e.KeyCode.ToString(), 1)
                     hotkeyB = keyValue
                 Case 65, 66, 67, 68, 69, 70, 71, 72, 73, 74, 75, 76, 77, 78, 79, 80, 81, 82, 83, 84, 85, 86, 87, 88, 89, 90
-                    Text = Strings.Right(m.KeyCode.ToString(), 1)
+                    Text = Strings.Right(e.KeyCode.ToString(), 1)
                     hotkeyB = keyValue
                 Case 96, 97, 98, 99, 100, 101, 102, 103, 104, 105
-                    Text = "Num" + Strings.Right(m.KeyCode.ToString(), 1)
+                    Text = "Num" + Strings.Right(e.KeyCode.ToString(), 1)
                     hotkeyB = keyValue 'Num
                 Case 106
                     Text = "Num*"
@@ -224,31 +224,31 @@ Public Class 热键框
             addk = 0
         Else
             '1、按shift，自动显示
-            If m.Shift And Not m.Control And Not m.Alt Then
+            If e.Shift And Not e.Control And Not e.Alt Then
                 Text = "Shift+"
                 addk = 4
             End If
             '2、control，自动显示
-            If m.Control And Not m.Shift And Not m.Alt Then
+            If e.Control And Not e.Shift And Not e.Alt Then
                 ' Setting the property converts 2 to String and back, so addk ends up 2, as the
                 ' other branches set it directly.
                 Text = "Ctrl+"
                 热键A值 = 2
             End If
             '3、alt，自动显示
-            If m.Alt And Not m.Shift And Not m.Control Then
+            If e.Alt And Not e.Shift And Not e.Control Then
                 Text = "Alt+"
                 addk = 1
             End If
             '判断是否Shift+Ctrl
-            If m.Shift And m.Control Then
+            If e.Shift And e.Control Then
                 Text = "Shift+Ctrl+"
                 addk = 6
-            ElseIf m.Shift And m.Alt Then
+            ElseIf e.Shift And e.Alt Then
                 '是否Shift+alt
                 Text = "Shift+Alt+"
                 addk = 5
-            ElseIf m.Control And m.Alt Then
+            ElseIf e.Control And e.Alt Then
                 '是否ctrl+alt
                 Text = "Ctrl+Alt+"
                 addk = 3
@@ -288,13 +288,13 @@ Public Class 热键框
                         Text += "Insert"
                         hotkeyB = keyValue
                     Case 48, 49, 50, 51, 52, 53, 54, 55, 56, 57
-                        Text += Strings.Right(m.KeyCode.ToString(), 1)
+                        Text += Strings.Right(e.KeyCode.ToString(), 1)
                         hotkeyB = keyValue
                     Case 65, 66, 67, 68, 69, 70, 71, 72, 73, 74, 75, 76, 77, 78, 79, 80, 81, 82, 83, 84, 85, 86, 87, 88, 89, 90
-                        Text += Strings.Right(m.KeyCode.ToString(), 1)
+                        Text += Strings.Right(e.KeyCode.ToString(), 1)
                         hotkeyB = keyValue
                     Case 96, 97, 98, 99, 100, 101, 102, 103, 104, 105
-                        Text += "Num" + Strings.Right(m.KeyCode.ToString(), 1)
+                        Text += "Num" + Strings.Right(e.KeyCode.ToString(), 1)
                         hotkeyB = keyValue 'Num
                     Case 106
                         Text += "Num*"
@@ -358,29 +358,29 @@ Public Class 热键框
         ScrollToCaret()
     End Sub
 
-    Private Sub 热键框_KeyPress(ByVal e As Object, ByVal m As KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub 热键框_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Me.KeyPress
 
     End Sub
 
-    Private Sub 热键框_KeyUp(ByVal e As Object, ByVal m As KeyEventArgs) Handles Me.KeyUp
+    Private Sub 热键框_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyUp
         Dim s As New Microsoft.VisualBasic.Devices.Keyboard
         ' Rechecked on release, so after all modifiers are let go the next key starts a new entry
         ' instead of adding to the current one.
         If (Not s.ShiftKeyDown) And (Not s.CtrlKeyDown) And (Not s.AltKeyDown) Then
-            shift = True
+            noModifier = True
         Else
-            shift = False
+            noModifier = False
         End If
         SelectionStart = Text.Length
         ScrollToCaret()
     End Sub
 
-    Private Sub 热键框_LostFocus(ByVal e As Object, ByVal m As EventArgs) Handles Me.LostFocus
+    Private Sub 热键框_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Me.LostFocus
 
     End Sub
 
 
-    Private Sub 热键框_TextChanged(ByVal e As Object, ByVal m As EventArgs) Handles Me.TextChanged
+    Private Sub 热键框_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.TextChanged
 
     End Sub
 
