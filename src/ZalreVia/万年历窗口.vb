@@ -12,8 +12,8 @@ Partial Public Class 万年历窗口
     Private today As DateTime = Now.ToShortDateString  '用于存放按键盘今天时的系统时间
     Private ifcall As DateTime = DateTime.Now  '用于存放当前选择弹出的时辰、一般日期和日程时的系统时间
     Private mlnow As DateTime = DateTime.Now  '用于存放按上一月、下月、上年、下年、今天按钮时的系统时间
-    Private jierilen As Integer = 30
-    Private DateSum As Integer = 1
+    Private 月天数 As Integer = 30
+    Private 首日列 As Integer = 1
     Private HLD As Integer
     Private HLM As Integer
     Private hlsb As Object = New SolidBrush(Color.Blue)
@@ -38,7 +38,7 @@ Partial Public Class 万年历窗口
     '子程序部分
 
     '无边框窗体
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub 万年历窗口_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         Call ClockOverlay.ClockRenderer.ReleaseCapture()
         Call ClockOverlay.ClockRenderer.SendMessageA(CInt(Handle), 161, 2, 0)
     End Sub
@@ -51,7 +51,7 @@ Partial Public Class 万年历窗口
         Dispose()
     End Sub
 
-    Private Sub 窗体设置_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub 万年历窗口_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Region = New Region(窗体.设置窗体菱角(Me, 3))
         ClockOverlay.ClockRenderer.IsCalendarOpen = True
         Dim 背景 As String = 程序.读INI("Clock设置", "背景图像", "", ClockOverlay.ClockRenderer.StartupPath)
@@ -81,14 +81,14 @@ Partial Public Class 万年历窗口
     End Sub
 
     '窗体控件相关事件
-    Private Sub cbm_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles 年份框.GotFocus, 月份框.GotFocus
+    Private Sub 年月框_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles 年份框.GotFocus, 月份框.GotFocus
         ClockOverlay.ClockRenderer.IsYearMonthBoxFocused = True
     End Sub
-    Private Sub cbm_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles 年份框.LostFocus, 月份框.LostFocus
+    Private Sub 年月框_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles 年份框.LostFocus, 月份框.LostFocus
         ClockOverlay.ClockRenderer.IsYearMonthBoxFocused = False
     End Sub
 
-    Private Sub cbm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 年份框.SelectedIndexChanged, 月份框.SelectedIndexChanged
+    Private Sub 年月框_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 年份框.SelectedIndexChanged, 月份框.SelectedIndexChanged
         ' The flag is true only while a year or month box has focus. Index changes made from code
         ' elsewhere therefore do not repaint by themselves, and the navigation routines call
         ' ChangeYearMonth explicitly.
@@ -121,7 +121,6 @@ Partial Public Class 万年历窗口
         If e.Button <> MouseButtons.Left Then Exit Sub
         If e.Y < 30 Then Exit Sub
         If e.Y > 391 Then Exit Sub
-        Dim mdates As DateTime
         Dim xi, yi As Integer
         ' Cells are 80 by 60 below a 30-pixel header, so a click at (170, 100) gives column 2 and
         ' row 1. X = 560 or Y near 391 yields an out-of-grid index, which the next check rejects.
@@ -129,8 +128,7 @@ Partial Public Class 万年历窗口
         yi = (e.Y - 30) \ 60
         If xi > 6 Or yi > 5 Then Exit Sub
         If hlbg(xi, yi) Is Nothing Then Exit Sub
-        mdates = DateTime.Parse(hlbg(xi, yi))
-        mlnow = mdates  '将现hlbg(xi,yi)时间值传给mlnow时间
+        mlnow = DateTime.Parse(hlbg(xi, yi))  '将现hlbg(xi,yi)时间值传给mlnow时间
         ChangeYearMonth() '需要变换的时间
         Dim k As New Microsoft.VisualBasic.Devices.Keyboard
         ' With Ctrl held, shows the whole-day distance from the previously chosen date. A zero
@@ -206,10 +204,9 @@ Partial Public Class 万年历窗口
     End Sub
 
     '开始画日历页
-    Private Sub 万年历_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
+    Private Sub Panel2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
         Dim g As System.Drawing.Graphics = e.Graphics
-        Dim pen1 As New Pen(Color.Blue, 2)
-        Dim p1 As New Pen(Color.FromArgb(128, 128, 128), 1)
+        Dim p1 As New Pen(Color.Gray, 1)
 
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
@@ -246,13 +243,11 @@ Partial Public Class 万年历窗口
         g.DrawString("星期五", New Font("方正细圆简体", 12, FontStyle.Bold), hlsb, 414, 8)
         g.DrawString("星期六", New Font("方正细圆简体", 12, FontStyle.Bold), hlsr, 494, 8)
 
-        ' DateSum becomes the column of day 1 (0 = Sunday) and jierilen the day count. For March
+        ' 首日列 becomes the column of day 1 (0 = Sunday) and 月天数 the day count. For March
         ' 2024, which starts on a Friday, they are 5 and 31.
-        GetMonthInfo(DateSum, jierilen, mlnow.Year, mlnow.Month, 1)
+        GetMonthInfo(首日列, 月天数, mlnow.Year, mlnow.Month, 1)
 
-        Dim xingqi As DateTime = CDate(mlnow.ToShortDateString)
-
-        Dim sfont As New Font("", 14)
+        Dim 选定日 As DateTime = CDate(mlnow.ToShortDateString)
 
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
@@ -262,9 +257,9 @@ Partial Public Class 万年历窗口
         Dim ix As Integer
         For iy = 0 To 5
             For ix = 0 To 6
-                If iy <> 0 OrElse ix >= DateSum Then
+                If iy <> 0 OrElse ix >= 首日列 Then
                     '结束一个月的空白
-                    If cx > jierilen Then
+                    If cx > 月天数 Then
                         Exit For
                     End If
                     '部分字符串的声明
@@ -273,7 +268,7 @@ Partial Public Class 万年历窗口
                     Dim Cn As String = Nothing
                     Dim Nf As String = Nothing
                     Dim Sj As String = Nothing
-                    ifcall = DateTime.Parse(Int(mlnow.Year) & "-" & Int(mlnow.Month) & "-" & cx) '构造出具体的一天的日期字符串
+                    ifcall = DateTime.Parse(mlnow.Year & "-" & mlnow.Month & "-" & cx) '构造出具体的一天的日期字符串
                     Nm = 获取农历月(ifcall)
                     Nd = 获取农历日(ifcall)
                     Cn = 获取公历节日(ifcall)
@@ -283,7 +278,7 @@ Partial Public Class 万年历窗口
                     ' Columns 1 to 5 are weekdays and get a blue day number. The else branch
                     ' differs only in drawing Sunday and Saturday numbers in red.
                     If ix > 0 AndAlso ix < 6 Then
-                        Dim yi As TimeSpan = ifcall - xingqi
+                        Dim yi As TimeSpan = ifcall - 选定日
                         ' Records the cell's date so clicks and tooltips can find it.
                         hlbg(ix, iy) = ifcall.ToShortDateString()
                         ' Both dates are at midnight, so zero days means this cell is the selected
@@ -301,7 +296,7 @@ Partial Public Class 万年历窗口
                         End If
                         g.DrawString(cx, New Font("仿宋_GB2312", 18, FontStyle.Bold), hlsb, 7 + 80 * ix, 37 + 60 * iy)
                     Else
-                        Dim ys As TimeSpan = ifcall - xingqi
+                        Dim ys As TimeSpan = ifcall - 选定日
                         hlbg(ix, iy) = ifcall.ToShortDateString()
                         If ys.Days = 0 Then g.DrawEllipse(New Pen(Color.Chocolate, 3), 5 + 80 * ix, 37 + 60 * iy, 38, 29)
                         If Cn IsNot Nothing Then g.DrawString(If(Cn.Length > 3, Cn.Substring(0, 3), Cn), New Font("仿宋_GB2312", 9), hlbr, 40 + 80 * ix, 38 + 60 * iy)
@@ -356,8 +351,7 @@ Partial Public Class 万年历窗口
     ''' CreateGraphics is lost at the next Paint.
     ''' </summary>
     Private Sub DrawMonthDays(ByVal i As Integer, ByVal j As Integer)
-        Dim xingqi As DateTime = CDate(mlnow.ToShortDateString)
-        Dim sfont As New Font("", 14)
+        Dim 选定日 As DateTime = CDate(mlnow.ToShortDateString)
         Dim g As System.Drawing.Graphics
         g = Panel2.CreateGraphics
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
@@ -379,7 +373,7 @@ Partial Public Class 万年历窗口
                     Dim Cn As String = Nothing
                     Dim Nf As String = Nothing
                     Dim Sj As String = Nothing
-                    ifcall = DateTime.Parse(Int(mlnow.Year) & "-" & Int(mlnow.Month) & "-" & cx) '构造出具体的一天的日期字符串
+                    ifcall = DateTime.Parse(mlnow.Year & "-" & mlnow.Month & "-" & cx) '构造出具体的一天的日期字符串
                     Nm = 获取农历月(ifcall)
                     Nd = 获取农历日(ifcall)
                     Cn = 获取公历节日(ifcall)
@@ -387,7 +381,7 @@ Partial Public Class 万年历窗口
                     Sj = 获取节气(ifcall)
 
                     If ix > 0 AndAlso ix < 6 Then
-                        Dim yi As TimeSpan = ifcall - xingqi
+                        Dim yi As TimeSpan = ifcall - 选定日
                         hlbg(ix, iy) = ifcall.ToShortDateString()
                         If yi.Days = 0 Then g.DrawEllipse(New Pen(Color.Chocolate, 3), 5 + 80 * ix, 37 + 60 * iy, 38, 29)
                         If Cn IsNot Nothing Then g.DrawString(If(Cn.Length > 3, Cn.Substring(0, 3), Cn), New Font("仿宋_GB2312", 9), hlbr, 40 + 80 * ix, 38 + 60 * iy)
@@ -399,7 +393,7 @@ Partial Public Class 万年历窗口
                         End If
                         g.DrawString(cx, New Font("仿宋_GB2312", 18, FontStyle.Bold), hlsb, 7 + 80 * ix, 37 + 60 * iy)
                     Else
-                        Dim ys As TimeSpan = ifcall - xingqi
+                        Dim ys As TimeSpan = ifcall - 选定日
                         hlbg(ix, iy) = ifcall.ToShortDateString()
                         If ys.Days = 0 Then g.DrawEllipse(New Pen(Color.Chocolate, 3), 5 + 80 * ix, 37 + 60 * iy, 38, 29)
                         If Cn IsNot Nothing Then g.DrawString(If(Cn.Length > 3, Cn.Substring(0, 3), Cn), New Font("仿宋_GB2312", 9), hlbr, 40 + 80 * ix, 38 + 60 * iy)
@@ -419,7 +413,7 @@ Partial Public Class 万年历窗口
         Next
     End Sub
 
-    Private Sub bt_btn(ByVal sender As Object, ByVal e As System.EventArgs) Handles 上一月按钮.Click, 下一月按钮.Click, 上一年按钮.Click, 下一年按钮.Click, 今天按钮.Click
+    Private Sub 导航按钮_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 上一月按钮.Click, 下一月按钮.Click, 上一年按钮.Click, 下一年按钮.Click, 今天按钮.Click
         ' These cases must match the Tag values set on the buttons in the designer (0, 1, 2, 4,
         ' 5).
         Select Case sender.Tag
@@ -494,9 +488,8 @@ Partial Public Class 万年历窗口
     End Function
 
     Private Sub 今天到()
-        Dim dta As DateTime = Now
         ' This uses the same 1902 to 2099 range as the year list.
-        If dta.Year > 1901 And Now.Year < 2100 Then
+        If Now.Year > 1901 And Now.Year < 2100 Then
             年份框.SelectedIndex = Now.Year - 1902
             月份框.SelectedIndex = Now.Month - 1
             mlnow = Now
