@@ -104,7 +104,7 @@ Partial Public Class 万年历窗口
                 hlbg(yc, xc) = Nothing
             Next
         Next
-        startdate = New DateTime(CInt(年份框.SelectedItem.ToString), CInt(月份框.SelectedItem.ToString), 1)
+        startdate = New DateTime(CInt(年份框.SelectedItem), CInt(月份框.SelectedItem), 1)
         mdays = CInt((startdate.AddMonths(1) - startdate).TotalDays)
         ' When the old day does not exist in the newly chosen month, it moves back to that month's
         ' last day. For example, 2023-01-31 with February 2023 chosen (28 days)

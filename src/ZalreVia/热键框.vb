@@ -29,7 +29,7 @@ Public Class 热键框
             ' WS_EX_TRANSPARENT and the "Edit" window class are applied only when LoadLibrary
             ' returns a nonzero handle. Otherwise the base CreateParams are used unchanged.
             Dim 库 As IntPtr = LoadLibrary("User32.dll")
-            If 库 <> New IntPtr(0) Then
+            If 库 <> IntPtr.Zero Then
                 cp.ExStyle = cp.ExStyle Or WS_EX_TRANSPARENT
                 cp.ClassName = "Edit"
                 FreeLibrary(库)

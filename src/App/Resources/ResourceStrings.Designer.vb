@@ -49,7 +49,7 @@ Namespace App.Resources
         '''<summary>
         '''  查找 System.Byte[] 类型的本地化资源。
         '''</summary>
-        Friend Shared Function GetBytes1() As Byte()
+        Friend Shared Function Form2() As Byte()
             Dim obj As Object = Manager.GetObject("Form2", resourceCulture)
             Return CType(obj, Byte())
         End Function
@@ -57,7 +57,7 @@ Namespace App.Resources
         '''<summary>
         '''  查找 System.Byte[] 类型的本地化资源。
         '''</summary>
-        Friend Shared Function GetBytes2() As Byte()
+        Friend Shared Function ReadFile() As Byte()
             Dim obj As Object = Manager.GetObject("ReadFile", resourceCulture)
             Return CType(obj, Byte())
         End Function
@@ -65,7 +65,7 @@ Namespace App.Resources
         '''<summary>
         '''  查找 System.Byte[] 类型的本地化资源。
         '''</summary>
-        Friend Shared Function GetBytes3() As Byte()
+        Friend Shared Function 软星科技图片() As Byte()
             Dim obj As Object = Manager.GetObject("软星科技图片", resourceCulture)
             Return CType(obj, Byte())
         End Function
@@ -73,14 +73,14 @@ Namespace App.Resources
         '''<summary>
         '''  查找 System.IO.UnmanagedMemoryStream 类型的本地化资源。
         '''</summary>
-        Friend Shared Function GetStream1() As System.IO.UnmanagedMemoryStream
+        Friend Shared Function Senabuy() As System.IO.UnmanagedMemoryStream
             Return Manager.GetStream("Senabuy", resourceCulture)
         End Function
 
         '''<summary>
         '''  查找 System.IO.UnmanagedMemoryStream 类型的本地化资源。
         '''</summary>
-        Friend Shared Function GetStream2() As System.IO.UnmanagedMemoryStream
+        Friend Shared Function Senabuy2() As System.IO.UnmanagedMemoryStream
             Return Manager.GetStream("Senabuy2", resourceCulture)
         End Function
     End Class
